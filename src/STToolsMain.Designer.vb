@@ -78,6 +78,7 @@ Partial Class STToolsMain
         '
         'LstSauvegarde
         '
+        Me.LstSauvegarde.BackColor = System.Drawing.Color.White
         Me.LstSauvegarde.CheckOnClick = True
         Me.LstSauvegarde.Location = New System.Drawing.Point(8, 96)
         Me.LstSauvegarde.Name = "LstSauvegarde"
