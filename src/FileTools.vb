@@ -25,7 +25,7 @@ Module FileTools
     ''' out.
     ''' </summary>
     Public Sub RefreshFile(ByVal FilePath As String, ByVal NewContent() As String)
-        Dim DataStream As New System.IO.StreamWriter(FilePath)
+        Dim DataStream As New System.IO.StreamWriter(FilePath, False, System.Text.Encoding.Default)
         Dim PosInStream As Integer
 
         For PosInStream = 0 To UBound(NewContent)

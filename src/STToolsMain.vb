@@ -13,7 +13,7 @@ Public Class STToolsMain
     Public ExecPath As String
     Public FieFile() As String
     Public SelectedItemInListBox
-    Public FilesListing() As String
+    Public FilesListing() As String = {}
     Public SelectedItems() As String
     Public PosInHistoryFile As Integer
 
@@ -34,7 +34,8 @@ Public Class STToolsMain
         ' history.sav and the sav folder are looked up under the working directory, not the
         ' program's folder.
         ExecPath = Environment.CurrentDirectory
-        ExtractFile(ExecPath & "\history.sav", AllItemsInFile)
+        ' Without history.sav, AllItemsInFile stays Nothing and the list stays empty.
+        If Dir(ExecPath & "\history.sav") <> "" Then ExtractFile(ExecPath & "\history.sav", AllItemsInFile)
         Try
             PosInHistoryFile = 0
             While (PosInHistoryFile <= UBound(AllItemsInFile))
@@ -83,9 +84,9 @@ Public Class STToolsMain
                 SearchFileName = Dir(ExecPath & "\sav\*.sav")
                 PosInFile = 0
                 While SearchFileName <> ""
-                    ' This is a case-insensitive substring match, so item "farm" selects both
-                    ' "Farm.sav" and "Farm_fie.sav".
-                    If InStr(LCase(SearchFileName), LCase(SelectedItems(PosInArray))) > 0 Then
+                    ' This is a case-insensitive match of the name followed by "." or "_", so item
+                    ' "farm" selects both "Farm.sav" and "Farm_fie.sav", but not "Farmland.sav".
+                    If InStr(LCase(SearchFileName), LCase(SelectedItems(PosInArray)) & ".") = 1 Or InStr(LCase(SearchFileName), LCase(SelectedItems(PosInArray)) & "_") = 1 Then
                         ReDim Preserve FilesListing(PosInFile)
                         FilesListing(PosInFile) = SearchFileName
                         SearchFileName = Dir()

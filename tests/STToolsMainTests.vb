@@ -57,11 +57,18 @@ Public Class STToolsMainTests
             Assert.Empty(ListedItems(Form))
             Assert.False(Form.BtnDelete.Enabled)
         End Using
+
+        ' So does a folder with no history.sav.
+        File.Delete(Path.Combine(GameFolder, "history.sav"))
+        Using Form = OpenForm()
+            Assert.Empty(ListedItems(Form))
+            Assert.False(Form.BtnDelete.Enabled)
+        End Using
     End Sub
 
     <Fact>
     Public Sub DeletesTheCheckedSaveWithItsFilesAndMarkedPictures()
-        MakeFile("history.sav", "Farm", "Meadow", "Hill")
+        MakeFile("history.sav", "Farm", "Meadow", "Hill", "Farmland")
         MakeFile("sav/Farm.sav")
         MakeFile("sav/Farm_fie.sav", "a\pics\farm.bmp true", "a\pics\barn.bmp false")
         MakeFile("sav/pics/farm.bmp")
@@ -69,13 +76,15 @@ Public Class STToolsMainTests
         MakeFile("sav/pics/barn.bmp")
         MakeFile("sav/Meadow.sav")
         MakeFile("sav/Hill.sav")
+        MakeFile("sav/Farmland.sav")
         Using Form = OpenForm()
             Form.LstSauvegarde.SetItemChecked(0, True)
             Form.BtnDelete.PerformClick()
-            Assert.Equal({"Meadow", "Hill"}, ListedItems(Form))
+            Assert.Equal({"Meadow", "Hill", "Farmland"}, ListedItems(Form))
         End Using
-        Assert.Equal({"Meadow", "Hill"}, HistoryLines())
-        Assert.Equal({"history.sav", "sav/Hill.sav", "sav/Meadow.sav", "sav/pics/barn.bmp"}, FilesLeft())
+        ' Farmland's files stay, though its name starts with Farm.
+        Assert.Equal({"Meadow", "Hill", "Farmland"}, HistoryLines())
+        Assert.Equal({"history.sav", "sav/Farmland.sav", "sav/Hill.sav", "sav/Meadow.sav", "sav/pics/barn.bmp"}, FilesLeft())
     End Sub
 
     <Fact>
