@@ -102,7 +102,7 @@ Public Class STToolsMain
                     ExtractFile(ExtractFieFileName, FieFile)
                     PosInFieFile = 0
                     While PosInFieFile <= UBound(FieFile)
-                        If InStr(LCase(FieFile(PosInFieFile)), LCase("true")) > 0 Then
+                        If InStr(LCase(FieFile(PosInFieFile)), "true") > 0 Then
                             ReDim Preserve FilesListing(PosInFile)
                             NameStart = InStr(FieFile(PosInFieFile), "\")
                             FileStart = InStr(NameStart + 1, FieFile(PosInFieFile), "\")
@@ -111,10 +111,10 @@ Public Class STToolsMain
                             ' true" this takes "pics\farm.bmp" (after the first backslash, through
                             ' "bmp"), and the next assignment takes "farm.bmp" (after the second
                             ' backslash).
-                            FilesListing(PosInFile) = Mid(FieFile(PosInFieFile), NameStart + 1, (InStr((LCase(FieFile(PosInFieFile))), LCase("bmp")) + 3) - (NameStart + 1))
+                            FilesListing(PosInFile) = Mid(FieFile(PosInFieFile), NameStart + 1, (InStr(LCase(FieFile(PosInFieFile)), "bmp") + 3) - (NameStart + 1))
                             PosInFile += 1
                             ReDim Preserve FilesListing(PosInFile)
-                            FilesListing(PosInFile) = Mid(FieFile(PosInFieFile), FileStart + 1, (InStr((FileStart + 1), LCase(FieFile(PosInFieFile)), LCase("bmp"))) - (FileStart - 2))
+                            FilesListing(PosInFile) = Mid(FieFile(PosInFieFile), FileStart + 1, InStr(FileStart + 1, LCase(FieFile(PosInFieFile)), "bmp") - (FileStart - 2))
 
                             PosInFile += 1
                             PosInFieFile += 1
