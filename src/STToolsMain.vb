@@ -61,7 +61,7 @@ Public Class STToolsMain
     Private Sub BtnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDelete.Click
         Dim SearchFileName As String
         Dim ExtractFieFileName As String
-        Dim TempName As String
+        Dim SavFolder As String
         Dim PosInFile As Integer
         Dim PosInFieFile As Integer
         Dim NameStart As Integer
@@ -125,12 +125,12 @@ Public Class STToolsMain
 
                 End If
                 Counter = 0
-                TempName = ExecPath & "\sav\"
+                SavFolder = ExecPath & "\sav\"
                 While Counter <= UBound(FilesListing)
                     ' Entries already gone are skipped, because Kill on a missing file throws and
                     ' only ArgumentNullException is caught.
-                    If Dir(TempName & FilesListing(Counter)) <> "" Then
-                        Kill(TempName & FilesListing(Counter))
+                    If Dir(SavFolder & FilesListing(Counter)) <> "" Then
+                        Kill(SavFolder & FilesListing(Counter))
                         Counter += 1
                     Else
                         Counter += 1
